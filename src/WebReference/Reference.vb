@@ -27,9 +27,14 @@ Namespace WebReference
         ''' </summary>
         Public Sub New()
             MyBase.New
-            ' This is only the default endpoint. Callers can assign Url after construction to
-            ' target another server without editing this class.
-            Me.Url = "http://203.0.113.10/LorbeNix_SVC/Service1.asmx"
+            ' The address set in the program's config file, where there is one, takes the place of
+            ' the default endpoint. Callers can still assign Url after construction.
+            Dim urlSetting As String = System.Configuration.ConfigurationManager.AppSettings("LorbeNix.WebReference.Service1")
+            If (Not (urlSetting) Is Nothing) Then
+                Me.Url = urlSetting
+            Else
+                Me.Url = "http://203.0.113.10/LorbeNix_SVC/Service1.asmx"
+            End If
         End Sub
         
         ''' <summary>
