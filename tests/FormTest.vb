@@ -28,6 +28,8 @@ Public MustInherit Class FormTest
         Next
     End Sub
 
+    Private Shared ReadOnly Answered As New HashSet(Of Form)
+
     ''' <summary>
     ''' Runs the action; each modal window that opens meanwhile gets the next answer, and each
     ''' message box is read and closed. Returns the message boxes' texts.
@@ -35,15 +37,16 @@ Public MustInherit Class FormTest
     Protected Shared Function Run(ByVal action As Action, ByVal ParamArray answers() As Action(Of Form)) As List(Of String)
         Dim texts As New List(Of String)
         Dim waiting As New Queue(Of Action(Of Form))(answers)
-        Dim seen As New HashSet(Of Form)
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                                       If Not f.Modal OrElse Not f.Visible OrElse Not seen.Add(f) Then Continue For
+                                       If Not f.Modal OrElse Not f.Visible OrElse Answered.Contains(f) Then Continue For
                                        If f.GetType.Name = "MessageBoxForm" Then
+                                           Answered.Add(f)
                                            texts.Add(f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
                                            f.Close()
-                                       Else
+                                       ElseIf waiting.Count > 0 Then
+                                           Answered.Add(f)
                                            waiting.Dequeue()(f)
                                        End If
                                    Next
@@ -92,6 +95,15 @@ Public MustInherit Class FormTest
         GetType(Control).GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {e})
     End Sub
 
+    ''' <summary>
+    ''' Types into the box as a user does: focus in, text, focus out.
+    ''' </summary>
+    Protected Shared Sub Type(ByVal box As TextBox, ByVal text As String)
+        Raise(box, "OnGotFocus", EventArgs.Empty)
+        box.Text = text
+        Raise(box, "OnLostFocus", EventArgs.Empty)
+    End Sub
+
     Protected Shared Sub Key(ByVal f As Form, ByVal name As String, ByVal k As Keys)
         Raise(Ctl(Of Control)(f, name), "OnKeyDown", New KeyEventArgs(k))
     End Sub
@@ -116,6 +128,26 @@ Public MustInherit Class FormTest
     Protected Shared Function Value(ByVal sql As String) As String
         Return DataModule.String_ReturnCe(sql)
     End Function
+
+    ''' <summary>
+    ''' Puts records into the store's table at every second of the next minute, so that the next
+    ''' upload's records stand there already.
+    ''' </summary>
+    Protected Shared Sub Occupy(ByVal table As String)
+        Dim ds As New DataSet
+        ds.ReadXml(Path.Combine(Store, "WH01.xml"))
+        Dim t As DataTable = ds.Tables.Add(table)
+        t.Columns.Add(table & "_01_NO")
+        t.Columns.Add(table & "_03_NO")
+        For s As Integer = 0 To 59
+            t.Rows.Add(Now.AddSeconds(s).ToString("HH:mm:ss"), Now.AddSeconds(s).ToString("yyyyMMdd"))
+        Next
+        ds.WriteXml(Path.Combine(Store, "WH01.xml"))
+    End Sub
+
+    Protected Shared Sub UseDSN(ByVal dsn As String)
+        DataModule.DataChang("update R00 set R00_01='" & dsn & "'", "", "", "")
+    End Sub
 
     Protected Shared Function StoreRows(ByVal table As String) As DataRow()
         Dim ds As New DataSet

@@ -29,13 +29,16 @@ Namespace WebReference
             MyBase.New
             ' The address set in the program's config file, where there is one, takes the place of
             ' the default endpoint. Callers can still assign Url after construction.
-            Dim urlSetting As String = System.Configuration.ConfigurationManager.AppSettings("LorbeNix.WebReference.Service1")
             If (Not (urlSetting) Is Nothing) Then
                 Me.Url = urlSetting
             Else
                 Me.Url = "http://203.0.113.10/LorbeNix_SVC/Service1.asmx"
             End If
         End Sub
+
+        ' Read before the first proxy is made: under Mono, the base class's setup hides the
+        ' program's appSettings from later reads.
+        Private Shared ReadOnly urlSetting As String = System.Configuration.ConfigurationManager.AppSettings("LorbeNix.WebReference.Service1")
         
         ''' <summary>
         ''' The first argument is the SOAPAction header and must equal the server's action exactly.
