@@ -159,7 +159,6 @@ Partial Class PDA201
         Me.Btn_download_R15.Size = New System.Drawing.Size(108, 45)
         Me.Btn_download_R15.TabIndex = 50
         Me.Btn_download_R15.Text = "下載採購資料"
-        Me.Btn_download_R15.Visible = False
         '
         'PDA201
         '

@@ -121,6 +121,28 @@ Public MustInherit Class FormTest
                End Sub
     End Function
 
+    ''' <summary>
+    ''' A lookup window's answer that tries it out and cancels: the number of rows the typed
+    ''' queries list, what a query matching nothing shows, and the input method while in the first
+    ''' query box and after it.
+    ''' </summary>
+    Protected Shared Function TryOut(ByVal seen As List(Of String)) As Action(Of Form)
+        Return Sub(f As Form)
+                   Dim query As Button = Ctl(Of Button)(f, "btnQry")
+                   Dim first As TextBox = Ctl(Of TextBox)(f, "QryValue1")
+                   Dim panel As Microsoft.WindowsCE.Forms.InputPanel = f.GetType.GetProperty("InputPanel1", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+                   query.PerformClick()
+                   seen.Add(CType(Ctl(Of DataGrid)(f, "Grid1").DataSource, DataTable).Rows.Count.ToString)
+                   Ctl(Of TextBox)(f, "QryValue2").Text = "ZZ"
+                   seen.AddRange(Run(AddressOf query.PerformClick))
+                   Raise(first, "OnGotFocus", EventArgs.Empty)
+                   seen.Add(panel.CurrentInputMethod.Name & panel.Enabled)
+                   Raise(first, "OnLostFocus", EventArgs.Empty)
+                   seen.Add(panel.CurrentInputMethod.Name & panel.Enabled)
+                   Menu(f, "取消")
+               End Sub
+    End Function
+
     Protected Shared Function Answer(ByVal text As String) As Action(Of Form)
         Return Sub(f As Form) Menu(f, text)
     End Function

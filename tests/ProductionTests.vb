@@ -144,24 +144,9 @@ Public Class ProductionTests
         Scan(p, "L002;MX-200", "7")
         p.r51_21.Text = "00"
         p.r51_02.Text = "X-2"
-        Dim listed As Integer
-        Dim methods As String = ""
-        Dim nothingFound As List(Of String) = Nothing
-        Run(Sub() Raise(p.btnOpWin, "OnClick", EventArgs.Empty), Sub(f As Form)
-                                                                     Dim w As openwin1 = f
-                                                                     w.btnQry.PerformClick()
-                                                                     listed = CType(w.Grid1.DataSource, DataTable).Rows.Count
-                                                                     w.QryValue2.Text = "ZZ"
-                                                                     nothingFound = Run(AddressOf w.btnQry.PerformClick)
-                                                                     Raise(w.QryValue1, "OnGotFocus", EventArgs.Empty)
-                                                                     methods = w.InputPanel1.CurrentInputMethod.Name & w.InputPanel1.Enabled
-                                                                     Raise(w.QryValue1, "OnLostFocus", EventArgs.Empty)
-                                                                     methods &= " " & w.InputPanel1.CurrentInputMethod.Name & w.InputPanel1.Enabled
-                                                                     Menu(w, "取消")
-                                                                 End Sub)
-        Assert.Equal(1, listed)
-        Assert.Equal({"查無符合資料!!"}, nothingFound)
-        Assert.Equal("全螢幕手寫True 注音False", methods)
+        Dim seen As New List(Of String)
+        Run(Sub() Raise(p.btnOpWin, "OnClick", EventArgs.Empty), TryOut(seen))
+        Assert.Equal({"1", "查無符合資料!!", "全螢幕手寫True", "注音False"}, seen)
         Assert.Equal("", p.R51_01.Text)
 
         p.r51_21.Text = ""

@@ -92,4 +92,39 @@ Public Class SystemTests
         Assert.False(File.Exists(Db))
         Assert.Contains("初始資料庫", File.ReadAllText(Log))
     End Sub
+    <Fact>
+    Public Sub WorkScreensOpenFromForm1AndGoBackToIt()
+        DataModule.CreateR00()
+        DataModule.DataChang("update R00 set R00_11='Y', R00_12='Y', R00_13='Y'", "", "", "")
+        For Each screen As Type In {GetType(PDA101), GetType(PDA201), GetType(PDA301)}
+            Dim f As Form1 = Open(Of Form1)()
+            f.Text = "使用者:U01"
+            Ctl(Of Button)(f, screen.Name).PerformClick()
+            Dim w As Form = Shown(Of Form)()
+            Assert.IsType(screen, w)
+            Assert.Equal("使用者:U01", w.Text)
+            Assert.True(f.IsDisposed)
+            Menu(w, "返回")
+            Assert.Equal("使用者:U01", Shown(Of Form1)().Text)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub LabelsAreDrawnOntoThePicture()
+        For Each f As Form In {New Form1, New PDA101, New PDA201, New PDA301}
+            f.Show()
+            Dim picture As PictureBox = Ctl(Of PictureBox)(f, "PictureBox1")
+            Dim label As Label = Ctl(Of Label)(f, "Label4")
+            Dim shot As New Bitmap(picture.Width, picture.Height)
+            picture.DrawToBitmap(shot, New Rectangle(0, 0, shot.Width, shot.Height))
+            Dim dark As Integer = 0
+            For x As Integer = label.Left To label.Right - 1
+                For y As Integer = label.Top To label.Bottom - 1
+                    If shot.GetPixel(x, y).GetBrightness < 0.4 Then dark += 1
+                Next
+            Next
+            Assert.False(label.Visible)
+            Assert.InRange(dark, 20, label.Width * label.Height \ 2)
+        Next
+    End Sub
 End Class
