@@ -5,7 +5,7 @@ cd "$(dirname "$0")"
 sudo=$([ "$(id -u)" = 0 ] || echo sudo)
 if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || [ ! -e /usr/lib/mono/4.5/Mono.Data.Sqlite.dll ]; then
   $sudo apt-get update -qq
-  DEBIAN_FRONTEND=noninteractive $sudo apt-get install -y -qq mono-complete libmono-sqlite4.0-cil xvfb xauth fonts-noto-cjk >/dev/null
+  DEBIAN_FRONTEND=noninteractive $sudo apt-get install -y -qq mono-complete libmono-sqlite4.0-cil xvfb xauth fonts-droid-fallback >/dev/null
 fi
 dotnet build tests -v q -nologo
 # The code names \program files\LorbeNix (database) and \Program Files\LorbeNix (log): one folder

@@ -118,7 +118,7 @@ Public Module DataModule
         For Each c As Control In pb.Parent.Controls
             If TypeOf c Is Label AndAlso c.BackColor = Color.Transparent Then
                 Dim lbl As Label = CType(c, Label)
-                Dim sf As New StringFormat
+                Dim sf As New StringFormat(StringFormatFlags.NoClip)
                 If lbl.TextAlign.ToString.EndsWith("Center") Then sf.Alignment = StringAlignment.Center
                 If lbl.TextAlign.ToString.EndsWith("Right") Then sf.Alignment = StringAlignment.Far
                 lbl.Visible = False
