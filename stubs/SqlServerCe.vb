@@ -102,7 +102,6 @@ Namespace System.Data.SqlServerCe
 
     Public Class SqlCeParameter
         Public Property ParameterName As String
-        Public Property SqlDbType As SqlDbType = SqlDbType.NVarChar
         Public Property Value As Object
 
         Public Sub New(ByVal parameterName As String, ByVal value As Object)
@@ -120,7 +119,7 @@ Namespace System.Data.SqlServerCe
         End Function
 
         Public Function Add(ByVal parameterName As String, ByVal type As SqlDbType) As SqlCeParameter
-            Return Add(New SqlCeParameter(parameterName, Nothing) With {.SqlDbType = type})
+            Return Add(New SqlCeParameter(parameterName, Nothing))
         End Function
 
         Public Function AddWithValue(ByVal parameterName As String, ByVal value As Object) As SqlCeParameter
