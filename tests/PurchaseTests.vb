@@ -50,6 +50,11 @@ Public Class PurchaseTests
         Assert.Equal({"連線失敗，請確認網路是否連線或DSN設定!!"}, Run(AddressOf m.Btn_download_R15.PerformClick, Answer("確定")))
         Assert.Equal("3", Value("select count(*) from R15"))
         Assert.Contains("連線失敗", File.ReadAllText(Log))
+
+        File.WriteAllText(Path.Combine(Store, "EMPTY.xml"), "<EMPTY />")
+        UseDSN("EMPTY")
+        Assert.Equal({"採購資料下載完成!!"}, Run(AddressOf m.Btn_download_R15.PerformClick, Answer("確定")))
+        Assert.Equal("0", Value("select count(*) from R15"))
     End Sub
 
     <Fact>

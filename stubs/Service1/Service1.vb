@@ -75,10 +75,12 @@ Public Module Service1
                 Case "GET_TIME"
                     result.Append(Now.ToString("yyyy/MM/dd HH:mm:ss"))
                 Case "GET_ACCOUNT_BY_u12"
-                    ' The open purchase-order lines, each field an element in the store's order.
-                    For Each row As DataRow In store.Tables("u12").Rows
+                    ' The open purchase-order lines, each field an element in the store's order; a store
+                    ' with no lines has no u12 table and answers an empty list.
+                    Dim lines As DataTable = If(store.Tables("u12"), New DataTable)
+                    For Each row As DataRow In lines.Rows
                         result.Append("<ACCOUNT_u12>")
-                        For Each col As DataColumn In store.Tables("u12").Columns
+                        For Each col As DataColumn In lines.Columns
                             result.Append("<" & col.ColumnName & ">" & SecurityElement.Escape(row(col).ToString) & "</" & col.ColumnName & ">")
                         Next
                         result.Append("</ACCOUNT_u12>")
