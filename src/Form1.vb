@@ -64,10 +64,10 @@ Public Class Form1
             If IO.File.Exists("\program files\LorbeNix\Warehousingmb.sdf") = True Then
                 IO.File.Delete("\program files\LorbeNix\Warehousingmb.sdf")
             End If
-            C.Dispose()
             MsgBox("初始資料庫完成!!")
             DataModule.LorbeNix_log("初始資料庫", 0)
         End If
+        C.Dispose()
     End Sub
 
     Private Sub PictureBox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint

@@ -112,6 +112,7 @@ Partial Public Class PDA100
                 Me.flength.Text = "0KB"
             End If
         End If
+        objrequest.Dispose()
     End Sub
 
     Private Sub OpenLog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpenLog.Click

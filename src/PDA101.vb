@@ -116,7 +116,7 @@ Public Class PDA101
                   " FROM R51 WITH (NOLOCK) " & _
                   " WHERE 1=1 " & _
                   " GROUP BY R51_01,R51_03,R51_21,R51_02,R51_14,R51_35,R51_36,R51_37,R51_38,R51_51,R51_55,R51_56 " & _
-                  " ORDER BY R51_01,R51_03 "
+                  " ORDER BY R51_03,R51_01 "
             apt = New SqlCeDataAdapter(Str, objCn)
             apt.Fill(Ds, "Header")
 
@@ -179,8 +179,8 @@ Public Class PDA101
                                    ",R02_51=@R02_51,R02_52=@R02_52" & _
                                    " where R02_00='1' "
                 cm.Parameters.AddWithValue("@R02_01", Convert.ToDateTime(strtime).ToString("yyyyMMdd"))
-                ' rs still holds the last row from the loop, which is ordered by R51_01 and
-                ' R51_03, so R02 records that row's quantity and numbers.
+                ' rs still holds the last row from the loop, which is ordered by R51_03 and
+                ' R51_01, so R02 records that row's quantity and numbers.
                 cm.Parameters.AddWithValue("@R02_50", rs!R51_56.ToString.Trim)
                 cm.Parameters.AddWithValue("@R02_51", rs!R51_37.ToString.Trim)
                 cm.Parameters.AddWithValue("@R02_52", rs!R51_38.ToString.Trim)

@@ -89,6 +89,7 @@ Public Class PDA111
 
 
         End If
+        drconnection.Close()
     End Sub
     Sub CreateR51()
         Dim drconnection As New SqlCeConnection(DataModule.ConnectStringCe)
@@ -114,6 +115,7 @@ Public Class PDA111
             drcommand.CommandText = "CREATE UNIQUE INDEX R51_K ON R51 (R51_01,R51_03)  "
             drcommand.ExecuteNonQuery()
         End If
+        drconnection.Close()
     End Sub
     Private Sub PictureBox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles PictureBox1.Paint
         DataModule.DrawLabelOnPictureBox(PictureBox1, e.Graphics)
@@ -183,6 +185,8 @@ Public Class PDA111
         ' and recalculation are skipped. The name is included so that equal text in another box
         ' does not match.
         If states.Text = tbx.Name & tbx.Text.Trim Then Exit Sub
+        ' Anything but a number, such as the "p" that KeyPress lets in, counts as blank below.
+        If Not IsNumeric(tbx.Text.Trim) Then tbx.Text = ""
         If tbx.Name = "r51_35" Then
             If tbx.Text.Trim = "" Then
                 tbx.Text = R02_51.Text.Trim
@@ -283,7 +287,7 @@ Public Class PDA111
             MsgBox("完成數量尚未輸入!!")
             Exit Sub
         End If
-        If Convert.ToDecimal(r51_51.Text.Trim) <= 0 Then
+        If Not IsNumeric(r51_51.Text.Trim) OrElse Convert.ToDecimal(r51_51.Text.Trim) <= 0 Then
             MsgBox("完成數量尚未輸入!!")
             Exit Sub
         End If
@@ -396,7 +400,7 @@ Public Class PDA111
             SQLCMD = "SELECT R51_01,R51_03,R51_21,R51_02,R51_14,R51_35,R51_36,R51_37,R51_38,R51_51,R51_55,R51_56  " & _
             "FROM R51 WITH (NOLOCK)  WHERE 1=1  " & _
             "GROUP BY R51_01,R51_03,R51_21,R51_02,R51_14,R51_35,R51_36,R51_37,R51_38,R51_51,R51_55,R51_56  " & _
-            "ORDER BY R51_01,R51_03 "
+            "ORDER BY R51_03,R51_01 "
 
 
             DrDataAdapter = New SqlCeDataAdapter(SQLCMD, drconnection)

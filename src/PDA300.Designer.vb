@@ -15,6 +15,9 @@ Partial Class PDA300
 
     '覆寫 Dispose 以清除元件清單。
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
         MyBase.Dispose(disposing)
     End Sub
 

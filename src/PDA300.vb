@@ -51,6 +51,7 @@ Public Class PDA300
             MyComm.CommandText = "insert R03 (R03_00,R03_16,R03_16a,R03_17,R03_17a,R03_37) values ('1','','Y','','Y','Y') "
             MyComm.ExecuteNonQuery()
         End If
+        MyConnect.Close()
     End Sub
     Sub ToUPPER()
         R03_16.Text = R03_16.Text.ToUpper

@@ -127,36 +127,38 @@ Public Class openwin
         Dim MyDs As New DataSet
         Dim strDb As String = ""
 
-        MyConn.Open()
-        ' The empty chk column gives every row a string slot that Grid1_Clicked toggles between ""
-        ' and "V".
-        strDb = "SELECT '' chk,R21_01,R21_03,R21_21,R21_02,R21_04,R21_05,R21_16,R21_22,R21_50,R21_51," _
-        & "R21_52,R21_89,R21_90  FROM R21  WHERE 1=1 "
-        ' Load appends a false condition, so the first fill returns no rows but still creates the
-        ' dsMain columns for the grid to bind to.
-        If Load Then strDb = strDb & "AND 1=2 "
+        Try
+            MyConn.Open()
+            ' The empty chk column gives every row a string slot that Grid1_Clicked toggles between ""
+            ' and "V".
+            strDb = "SELECT '' chk,R21_01,R21_03,R21_21,R21_02,R21_04,R21_05,R21_16,R21_22,R21_50,R21_51," _
+            & "R21_52,R21_89,R21_90  FROM R21  WHERE 1=1 "
+            ' Load appends a false condition, so the first fill returns no rows but still creates the
+            ' dsMain columns for the grid to bind to.
+            If Load Then strDb = strDb & "AND 1=2 "
 
-        '篩選改為模糊查詢
-        If QryValue1.Text.Trim <> "" Then strDb = strDb & "and R21_21 like @Qry1 "
-        If QryValue2.Text.Trim <> "" Then strDb = strDb & "and R21_02 like @Qry2 "
+            '篩選改為模糊查詢
+            If QryValue1.Text.Trim <> "" Then strDb = strDb & "and R21_21 like @Qry1 "
+            If QryValue2.Text.Trim <> "" Then strDb = strDb & "and R21_02 like @Qry2 "
 
-        ' Grouping on every selected column except chk folds identical records into one row.
-        strDb = strDb & " GROUP BY R21_01,R21_03,R21_21,R21_02,R21_04,R21_05,R21_16,R21_22,R21_50,R21_51," _
-            & "R21_52,R21_89,R21_90 "
-        strDb = strDb & " ORDER BY R21_01 DESC ,R21_03 "
+            ' Grouping on every selected column except chk folds identical records into one row.
+            strDb = strDb & " GROUP BY R21_01,R21_03,R21_21,R21_02,R21_04,R21_05,R21_16,R21_22,R21_50,R21_51," _
+                & "R21_52,R21_89,R21_90 "
+            strDb = strDb & " ORDER BY R21_01 DESC ,R21_03 "
 
-        MyAdpt = New SqlServerCe.SqlCeDataAdapter(strDb, MyConn)
-        ' Each parameter is added under the same condition that appended its placeholder, so
-        ' placeholders and parameters always match. The text is wrapped in % on both sides for a
-        ' contains match.
-        If QryValue1.Text.Trim <> "" Then MyAdpt.SelectCommand.Parameters.Add(New SqlServerCe.SqlCeParameter("@Qry1", CObj("%" & QryValue1.Text.Trim & "%")))
-        If QryValue2.Text.Trim <> "" Then MyAdpt.SelectCommand.Parameters.Add(New SqlServerCe.SqlCeParameter("@Qry2", CObj("%" & QryValue2.Text.Trim & "%")))
-        If Not MyDs.Tables("dsMain") Is Nothing Then MyDs.Tables("dsMain").Clear()
-        MyAdpt.Fill(MyDs, "dsMain")
-        Grid1.DataSource = MyDs.Tables("dsMain")
-
-        MyConn.Close()
-        Me.Enabled = True
+            MyAdpt = New SqlServerCe.SqlCeDataAdapter(strDb, MyConn)
+            ' Each parameter is added under the same condition that appended its placeholder, so
+            ' placeholders and parameters always match. The text is wrapped in % on both sides for a
+            ' contains match.
+            If QryValue1.Text.Trim <> "" Then MyAdpt.SelectCommand.Parameters.Add(New SqlServerCe.SqlCeParameter("@Qry1", CObj("%" & QryValue1.Text.Trim & "%")))
+            If QryValue2.Text.Trim <> "" Then MyAdpt.SelectCommand.Parameters.Add(New SqlServerCe.SqlCeParameter("@Qry2", CObj("%" & QryValue2.Text.Trim & "%")))
+            If Not MyDs.Tables("dsMain") Is Nothing Then MyDs.Tables("dsMain").Clear()
+            MyAdpt.Fill(MyDs, "dsMain")
+            Grid1.DataSource = MyDs.Tables("dsMain")
+        Finally
+            MyConn.Close()
+            Me.Enabled = True
+        End Try
         Grid1.Focus()
         ' Clears the highlight on row 0, so no row looks chosen until tapped.
         If CType(Grid1.DataSource, DataTable).Rows.Count > 0 Then
@@ -222,9 +224,9 @@ Public Class openwin
         '將輸入法換回注音
         Dim InputMd As Microsoft.WindowsCE.Forms.InputMethod
 
-        ' The panel is hidden before switching back, and only if the method was changed.
+        ' The panel is hidden, and the method switched back if it was changed.
+        InputPanel1.Enabled = False
         If InputPanel1.CurrentInputMethod.Name <> "注音" Then
-            InputPanel1.Enabled = False
             For Each InputMd In InputPanel1.InputMethods
                 If InputMd.Name = "注音" Then
                     InputPanel1.CurrentInputMethod = InputMd

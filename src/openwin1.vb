@@ -172,34 +172,36 @@ Public Class openwin1
         Dim ds As New DataSet
         Dim strSql As String = ""
 
-        cn.Open()
+        Try
+            cn.Open()
 
-        strSql = "SELECT '' chk,R51_01,R51_03,R51_21,R51_02,R51_14,R51_35,R51_36,R51_37,R51_38,R51_51,R51_55,R51_56  FROM R51  WHERE 1=1 "
+            strSql = "SELECT '' chk,R51_01,R51_03,R51_21,R51_02,R51_14,R51_35,R51_36,R51_37,R51_38,R51_51,R51_55,R51_56  FROM R51  WHERE 1=1 "
 
-        If Load Then
-            ' On first load "1=2" returns no rows. The grid still gets the column layout without
-            ' running a search.
-            strSql = strSql & "AND 1=2 "
-        End If
+            If Load Then
+                ' On first load "1=2" returns no rows. The grid still gets the column layout without
+                ' running a search.
+                strSql = strSql & "AND 1=2 "
+            End If
 
-        If QryValue1.Text.Trim <> "" Then strSql = strSql & "and R51_21 like @R51_21 "
-        If QryValue2.Text.Trim <> "" Then strSql = strSql & "and R51_02 like @R51_02 "
-        ' Grouping on every selected column merges identical records into one row.
-        strSql = strSql & " GROUP BY R51_01,R51_03,R51_21,R51_02,R51_14,R51_35,R51_36,R51_37,R51_38,R51_51,R51_55,R51_56 "
+            If QryValue1.Text.Trim <> "" Then strSql = strSql & "and R51_21 like @R51_21 "
+            If QryValue2.Text.Trim <> "" Then strSql = strSql & "and R51_02 like @R51_02 "
+            ' Grouping on every selected column merges identical records into one row.
+            strSql = strSql & " GROUP BY R51_01,R51_03,R51_21,R51_02,R51_14,R51_35,R51_36,R51_37,R51_38,R51_51,R51_55,R51_56 "
 
-        strSql = strSql & " ORDER BY R51_01 DESC ,R51_03 "
+            strSql = strSql & " ORDER BY R51_01 DESC ,R51_03 "
 
-        da = New SqlCeDataAdapter(strSql, cn)
-        ' Input is trimmed and wrapped in % so it matches anywhere in the field. A % or _ typed by
-        ' the user also acts as a wildcard.
-        If QryValue1.Text.Trim <> "" Then da.SelectCommand.Parameters.Add(New SqlCeParameter("@R51_21", "%" & QryValue1.Text.Trim & "%"))
-        If QryValue2.Text.Trim <> "" Then da.SelectCommand.Parameters.Add(New SqlCeParameter("@R51_02", "%" & QryValue2.Text.Trim & "%"))
-        If Not ds.Tables("dsMain") Is Nothing Then ds.Tables("dsMain").Clear()
-        da.Fill(ds, "dsMain")
-        Grid1.DataSource = ds.Tables("dsMain")
-
-        cn.Close()
-        Me.Enabled = True
+            da = New SqlCeDataAdapter(strSql, cn)
+            ' Input is trimmed and wrapped in % so it matches anywhere in the field. A % or _ typed by
+            ' the user also acts as a wildcard.
+            If QryValue1.Text.Trim <> "" Then da.SelectCommand.Parameters.Add(New SqlCeParameter("@R51_21", "%" & QryValue1.Text.Trim & "%"))
+            If QryValue2.Text.Trim <> "" Then da.SelectCommand.Parameters.Add(New SqlCeParameter("@R51_02", "%" & QryValue2.Text.Trim & "%"))
+            If Not ds.Tables("dsMain") Is Nothing Then ds.Tables("dsMain").Clear()
+            da.Fill(ds, "dsMain")
+            Grid1.DataSource = ds.Tables("dsMain")
+        Finally
+            cn.Close()
+            Me.Enabled = True
+        End Try
         Grid1.Focus()
 
         ' Clears the highlight on the first row, so no row looks chosen before the user taps one.
@@ -262,8 +264,8 @@ Public Class openwin1
     End Sub
     Private Sub ResetInputMethod(ByVal sender As Object, ByVal e As System.EventArgs) Handles QryValue1.LostFocus
         ' On leaving the lot box, the keyboard switches back to 注音 and the panel is hidden.
+        InputPanel1.Enabled = False
         If InputPanel1.CurrentInputMethod.Name <> "注音" Then
-            InputPanel1.Enabled = False
             Dim im As Microsoft.WindowsCE.Forms.InputMethod
             For Each im In InputPanel1.InputMethods
                 If im.Name = "注音" Then InputPanel1.CurrentInputMethod = im

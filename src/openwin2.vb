@@ -123,48 +123,50 @@ Public Class openwin2
         ds = New DataSet
         sql = ""
         cn = New SqlCeConnection(DataModule.ConnectStringCe)
-        cn.Open()
+        Try
+            cn.Open()
 
-        sql = "SELECT '' chk,R31_01,R31_03,R31_02,R31_16,R31_17,R31_51 "
-        sql += " FROM R31 "
-        sql += " WHERE 1=1 "
-        If Load = True Then
-            ' On first load, 1=2 returns no rows, so the grid binds to the column layout without
-            ' data.
-            sql += "AND 1=2 "
-        End If
+            sql = "SELECT '' chk,R31_01,R31_03,R31_02,R31_16,R31_17,R31_51 "
+            sql += " FROM R31 "
+            sql += " WHERE 1=1 "
+            If Load = True Then
+                ' On first load, 1=2 returns no rows, so the grid binds to the column layout without
+                ' data.
+                sql += "AND 1=2 "
+            End If
 
-        ' Each placeholder is added under the same trimmed-text test as its parameter below, so
-        ' the two must change together.
-        If QryValue1.Text.Trim <> "" Then
-            sql &= "and R31_16 like @QryValue1 "
-        End If
-        If QryValue2.Text.Trim <> "" Then
-            sql &= "and R31_02 like @QryValue2 "
-        End If
+            ' Each placeholder is added under the same trimmed-text test as its parameter below, so
+            ' the two must change together.
+            If QryValue1.Text.Trim <> "" Then
+                sql &= "and R31_16 like @QryValue1 "
+            End If
+            If QryValue2.Text.Trim <> "" Then
+                sql &= "and R31_02 like @QryValue2 "
+            End If
 
-        ' Grouping on every selected column collapses duplicate rows.
-        sql += " GROUP BY R31_01,R31_03,R31_02,R31_16,R31_17,R31_51 "
-        sql += " ORDER BY R31_01 DESC ,R31_03 "
+            ' Grouping on every selected column collapses duplicate rows.
+            sql += " GROUP BY R31_01,R31_03,R31_02,R31_16,R31_17,R31_51 "
+            sql += " ORDER BY R31_01 DESC ,R31_03 "
 
-        da = New SqlCeDataAdapter(sql, cn)
-        If QryValue1.Text.Trim <> "" Then
-            ' The % on both sides makes this a contains match on the trimmed input.
-            da.SelectCommand.Parameters.AddWithValue("@QryValue1", "%" & QryValue1.Text.Trim & "%")
-        End If
-        If QryValue2.Text.Trim <> "" Then
-            da.SelectCommand.Parameters.AddWithValue("@QryValue2", "%" & QryValue2.Text.Trim & "%")
-        End If
+            da = New SqlCeDataAdapter(sql, cn)
+            If QryValue1.Text.Trim <> "" Then
+                ' The % on both sides makes this a contains match on the trimmed input.
+                da.SelectCommand.Parameters.AddWithValue("@QryValue1", "%" & QryValue1.Text.Trim & "%")
+            End If
+            If QryValue2.Text.Trim <> "" Then
+                da.SelectCommand.Parameters.AddWithValue("@QryValue2", "%" & QryValue2.Text.Trim & "%")
+            End If
 
-        If Not ds.Tables("dsMain") Is Nothing Then
-            ds.Tables("dsMain").Clear()
-        End If
-        da.Fill(ds, "dsMain")
+            If Not ds.Tables("dsMain") Is Nothing Then
+                ds.Tables("dsMain").Clear()
+            End If
+            da.Fill(ds, "dsMain")
 
-        Grid1.DataSource = ds.Tables("dsMain")
-
-        cn.Close()
-        Me.Enabled = True
+            Grid1.DataSource = ds.Tables("dsMain")
+        Finally
+            cn.Close()
+            Me.Enabled = True
+        End Try
         Grid1.Focus()
         ' The first row starts unselected after binding.
         If CType(Grid1.DataSource, DataTable).Rows.Count > 0 Then Grid1.UnSelect(0)
@@ -229,8 +231,8 @@ Public Class openwin2
     End Sub
     Private Sub ResetInputMethod(ByVal sender As Object, ByVal e As System.EventArgs) Handles QryValue1.LostFocus
         'reset input method
+        InputPanel1.Enabled = False
         If InputPanel1.CurrentInputMethod.Name <> "注音" Then
-            InputPanel1.Enabled = False
             For Each im As InputMethod In InputPanel1.InputMethods
                 If im.Name = "注音" Then
                     InputPanel1.CurrentInputMethod = im

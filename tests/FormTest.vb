@@ -123,7 +123,8 @@ Public MustInherit Class FormTest
 
     ''' <summary>
     ''' A lookup window's answer that tries it out and cancels: the number of rows the typed
-    ''' queries list, what a query matching nothing shows, and the input method while in the first
+    ''' queries list, what a query matching nothing shows, whether the window takes input again
+    ''' after a query fails on a missing database file, and the input method while in the first
     ''' query box and after it.
     ''' </summary>
     Protected Shared Function TryOut(ByVal seen As List(Of String)) As Action(Of Form)
@@ -135,6 +136,15 @@ Public MustInherit Class FormTest
                    seen.Add(CType(Ctl(Of DataGrid)(f, "Grid1").DataSource, DataTable).Rows.Count.ToString)
                    Ctl(Of TextBox)(f, "QryValue2").Text = "ZZ"
                    seen.AddRange(Run(AddressOf query.PerformClick))
+                   File.Move(Db, Db & ".away")
+                   Try
+                       query.PerformClick()
+                   Catch ex As SqlServerCe.SqlCeException
+                       seen.Add(f.Enabled.ToString)
+                       ' A window left out of use would not close here.
+                       f.Enabled = True
+                   End Try
+                   File.Move(Db & ".away", Db)
                    Raise(first, "OnGotFocus", EventArgs.Empty)
                    seen.Add(panel.CurrentInputMethod.Name & panel.Enabled)
                    Raise(first, "OnLostFocus", EventArgs.Empty)

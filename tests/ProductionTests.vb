@@ -22,6 +22,8 @@ Public Class ProductionTests
     Private Shared Function Scan(ByVal p As PDA111, ByVal qr As String, ByVal qty As String) As List(Of String)
         p.QRCODE.Text = qr
         Run(Sub() Key(p, "QRCODE", Keys.Enter))
+        ' Work from midnight, so that the entry's times hold at any hour the tests run.
+        Type(p.r51_35, "0")
         p.r51_51.Text = qty
         Return Run(Sub() Menu(p, "上傳"))
     End Function
@@ -102,6 +104,8 @@ Public Class ProductionTests
         Type(p.r51_35, "25")
         Type(p.r51_36, "75")
         Assert.Equal({"08", "00"}, {p.r51_35.Text, p.r51_36.Text})
+        Type(p.r51_35, "p")
+        Assert.Equal("08", p.r51_35.Text)
         Assert.Equal({"時間錯誤!!"}, Run(Sub() Type(p.r51_37, "7")))
     End Sub
 
@@ -111,6 +115,10 @@ Public Class ProductionTests
         Assert.Equal({"批號尚未輸入!!"}, Run(Sub() Menu(p, "上傳")))
         p.r51_21.Text = "L001"
         Assert.Equal({"成品型號尚未輸入!!"}, Run(Sub() Menu(p, "上傳")))
+        p.r51_21.Text = "L001"
+        p.r51_02.Text = "MX-100"
+        p.r51_51.Text = "p"
+        Assert.Equal({"完成數量尚未輸入!!"}, Run(Sub() Menu(p, "上傳")))
         p.r51_21.Text = "L001"
         p.r51_02.Text = "MX-100"
         p.r51_51.Text = "0"
@@ -146,7 +154,7 @@ Public Class ProductionTests
         p.r51_02.Text = "X-2"
         Dim seen As New List(Of String)
         Run(Sub() Raise(p.btnOpWin, "OnClick", EventArgs.Empty), TryOut(seen))
-        Assert.Equal({"1", "查無符合資料!!", "全螢幕手寫True", "注音False"}, seen)
+        Assert.Equal({"1", "查無符合資料!!", "True", "全螢幕手寫True", "注音False"}, seen)
         Assert.Equal("", p.R51_01.Text)
 
         p.r51_21.Text = ""

@@ -124,7 +124,7 @@ Public Class PurchaseTests
         p.r21_02.Text = "1002"
         Dim seen As New List(Of String)
         Run(Sub() Raise(p.btnOpWin, "OnClick", EventArgs.Empty), TryOut(seen))
-        Assert.Equal({"1", "查無符合資料!!", "全螢幕手寫True", "注音False"}, seen)
+        Assert.Equal({"1", "查無符合資料!!", "True", "全螢幕手寫True", "注音False"}, seen)
         Assert.Equal("", p.R21_01.Text)
     End Sub
 

@@ -118,7 +118,7 @@ Public Class TransferTests
         p.r31_02.Text = "100"
         Dim seen As New List(Of String)
         Run(Sub() Raise(p.btnOpWin, "OnClick", EventArgs.Empty), TryOut(seen))
-        Assert.Equal({"1", "查無符合資料!!", "全螢幕手寫True", "注音False"}, seen)
+        Assert.Equal({"1", "查無符合資料!!", "True", "全螢幕手寫True", "注音False"}, seen)
     End Sub
 
     <Fact>
