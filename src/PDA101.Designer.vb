@@ -12,7 +12,7 @@ Partial Public Class PDA101
     Friend WithEvents MenuItem0 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
     Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
-    Friend WithEvents PDA211 As System.Windows.Forms.Button
+    Friend WithEvents PDA111 As System.Windows.Forms.Button
     Friend WithEvents UserID As System.Windows.Forms.Label
     Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
     Friend WithEvents loginDate As System.Windows.Forms.TextBox
@@ -31,7 +31,7 @@ Partial Public Class PDA101
         Me.MenuItem1 = New System.Windows.Forms.MenuItem
         Me.MenuItem4 = New System.Windows.Forms.MenuItem
         Me.MenuItem2 = New System.Windows.Forms.MenuItem
-        Me.PDA211 = New System.Windows.Forms.Button
+        Me.PDA111 = New System.Windows.Forms.Button
         Me.UserID = New System.Windows.Forms.Label
         Me.PictureBox1 = New System.Windows.Forms.PictureBox
         Me.loginDate = New System.Windows.Forms.TextBox
@@ -65,14 +65,14 @@ Partial Public Class PDA101
         '
         Me.MenuItem2.Text = "返回"
         '
-        'PDA211
+        'PDA111
         '
-        Me.PDA211.Font = New System.Drawing.Font("Tahoma", 11.0!, System.Drawing.FontStyle.Bold)
-        Me.PDA211.Location = New System.Drawing.Point(9, 86)
-        Me.PDA211.Name = "PDA211"
-        Me.PDA211.Size = New System.Drawing.Size(108, 45)
-        Me.PDA211.TabIndex = 1
-        Me.PDA211.Text = "生產入庫作業"
+        Me.PDA111.Font = New System.Drawing.Font("Tahoma", 11.0!, System.Drawing.FontStyle.Bold)
+        Me.PDA111.Location = New System.Drawing.Point(9, 86)
+        Me.PDA111.Name = "PDA111"
+        Me.PDA111.Size = New System.Drawing.Size(108, 45)
+        Me.PDA111.TabIndex = 1
+        Me.PDA111.Text = "生產入庫作業"
         '
         'UserID
         '
@@ -161,7 +161,7 @@ Partial Public Class PDA101
         Me.Controls.Add(Me.Label4)
         Me.Controls.Add(Me.loginDate)
         Me.Controls.Add(Me.UserID)
-        Me.Controls.Add(Me.PDA211)
+        Me.Controls.Add(Me.PDA111)
         Me.Controls.Add(Me.PictureBox1)
         Me.Location = New System.Drawing.Point(0, 0)
         Me.Menu = Me.MainMenu1

@@ -48,7 +48,7 @@ Public Class PDA101
         DrawLabelOnPictureBox(PictureBox1, e.Graphics)
     End Sub
 
-    Private Sub PDA211_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PDA211.Click
+    Private Sub PDA111_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PDA111.Click
         ' Putaway is refused while any receipt waits in R51.
         If String_ReturnCe("select count(1) from R51") > "0" Then
             MsgBox("尚有生產入庫資料未上傳，請先上傳生產資料!!")

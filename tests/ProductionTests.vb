@@ -12,7 +12,7 @@ Public Class ProductionTests
         Dim m As PDA101 = Open(Of PDA101)()
         m.Text = "使用者:U01"
         m.UserID.Text = "U01"
-        Run(AddressOf m.PDA211.PerformClick)
+        Run(AddressOf m.PDA111.PerformClick)
         Return Shown(Of PDA111)()
     End Function
 
@@ -49,7 +49,7 @@ Public Class ProductionTests
         Menu(p, "返回")
         Dim m As PDA101 = Shown(Of PDA101)()
         Assert.Equal({"使用者:U01", "U01"}, {m.Text, m.UserID.Text})
-        Assert.Equal({"尚有生產入庫資料未上傳，請先上傳生產資料!!"}, Run(AddressOf m.PDA211.PerformClick))
+        Assert.Equal({"尚有生產入庫資料未上傳，請先上傳生產資料!!"}, Run(AddressOf m.PDA111.PerformClick))
 
         UseDSN("WH01")
         Assert.Equal({"上傳成功!!"}, Run(AddressOf m.Btn_upload.PerformClick))
