@@ -4,7 +4,7 @@ Public Class PDA300
 
     Private Sub PDA300_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Creates the table before GetR03 reads it, so a first run finds the seeded row.
-        CreateR02()
+        CreateR03()
         GetR03()
     End Sub
     Sub GetR03()
@@ -35,7 +35,7 @@ Public Class PDA300
         Catch ex As Exception
         End Try
     End Sub
-    Sub CreateR02()
+    Sub CreateR03()
         Dim MyConst As String
         MyConst = DataModule.ConnectStringCe()
         Dim MyConnect As New SqlCeConnection(MyConst)
