@@ -18,22 +18,19 @@ Public Class PDA111
 
     Dim nCnt As Integer
     Private Sub PDA111_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        'start by doing this
         CreateR02()
         CreateR51()
         GetR02()
         DSN.Text = DataModule.String_ReturnCe("select R00_01 from R00 where 1=1 ")
 
-        Dim str989 As String
-        Dim ser100 As New WebReference.Service1
+        Dim strToday As String
 
-        str989 = Convert.ToDateTime(Now).ToString("yyyy/MM/dd HH:mm:ss")
-        str989 = Convert.ToDateTime(str989).ToString("yyyyMMdd")
+        strToday = Now.ToString("yyyyMMdd")
 
         ' This is the same daily reset as in GetData, done here from the device clock when the
         ' form opens.
-        If str989.Trim <> CType(R02_01.Text, String).Trim Then
-            R02_01.Text = str989.Trim
+        If strToday.Trim <> R02_01.Text.Trim Then
+            R02_01.Text = strToday.Trim
             R02_50.Text = "10"
             R02_51.Text = "08"
             R02_52.Text = "00"
@@ -342,7 +339,7 @@ Public Class PDA111
                 ' Two inserts within the same second produce the same key, and the insert raises
                 ' into the Catch below.
                 C_Date = Now.ToString("HH:mm:ss")
-                I_Date = Today.ToString("yyyyMMdd").ToString.Trim
+                I_Date = Today.ToString("yyyyMMdd").Trim
                 drcommand.CommandText = "insert R51 (R51_01,R51_03,R51_21,R51_02,R51_14,R51_35,R51_36,R51_37,R51_38,R51_51,R51_55,R51_56) values(@R51_01,@R51_03,@R51_21,@R51_02,@R51_14,@R51_35,@R51_36,@R51_37,@R51_38,@R51_51,@R51_55,@R51_56) "
 
                 drcommand.Parameters.Clear()
@@ -417,7 +414,7 @@ Public Class PDA111
             Dim ii As Integer
 
             ' The array is sized to the row count and filled in row order through ii.
-            Dim Tablename(dsTable.Tables("Header").Rows.Count - 1) As WebReference.Table_r51
+            Dim Table_m(dsTable.Tables("Header").Rows.Count - 1) As WebReference.Table_r51
             ii = 0
             For Each drRow In dsTable.Tables("Header").Rows
                 Dim timeStr As String
@@ -433,38 +430,38 @@ Public Class PDA111
                 timeStr = Convert.ToDateTime(Date_Str).ToString("HH:mm:ss")
                 dateStr = Convert.ToDateTime(Date_Str).ToString("yyyyMMdd")
 
-                Dim Tablename1 As New WebReference.Table_r51
-                Tablename1.r51_00_NO = "A"
-                Tablename1.r51_01_NO = timeStr
-                Tablename1.r51_03_NO = dateStr
+                Dim m As New WebReference.Table_r51
+                m.r51_00_NO = "A"
+                m.r51_01_NO = timeStr
+                m.r51_03_NO = dateStr
 
-                Tablename1.r51_21_NO = ((drRow.Item("R51_21")).ToString).Trim
-                Tablename1.r51_02_NO = ((drRow.Item("R51_02")).ToString).Trim
-                Tablename1.r51_05_NO = "N"
-                Tablename1.r51_14_NO = ((drRow.Item("R51_14")).ToString).Trim
-                Tablename1.r51_35_NO = ((drRow.Item("R51_35")).ToString).Trim
-                Tablename1.r51_36_NO = ((drRow.Item("R51_36")).ToString).Trim
-                Tablename1.r51_37_NO = ((drRow.Item("R51_37")).ToString).Trim
-                Tablename1.r51_38_NO = ((drRow.Item("R51_38")).ToString).Trim
-                Tablename1.r51_51_NO = ((drRow.Item("R51_51")).ToString).Trim
-                Tablename1.r51_55_NO = ((drRow.Item("R51_55")).ToString).Trim
-                Tablename1.r51_56_NO = ((drRow.Item("R51_56")).ToString).Trim
-                Tablename1.r51_81_NO = ""
-                Tablename1.r51_82_NO = ""
-                Tablename1.r51_83_NO = ""
-                Tablename1.r51_89_NO = ""
-                Tablename1.r51_90_NO = UserID.Text
+                m.r51_21_NO = drRow.Item("R51_21").ToString.Trim
+                m.r51_02_NO = drRow.Item("R51_02").ToString.Trim
+                m.r51_05_NO = "N"
+                m.r51_14_NO = drRow.Item("R51_14").ToString.Trim
+                m.r51_35_NO = drRow.Item("R51_35").ToString.Trim
+                m.r51_36_NO = drRow.Item("R51_36").ToString.Trim
+                m.r51_37_NO = drRow.Item("R51_37").ToString.Trim
+                m.r51_38_NO = drRow.Item("R51_38").ToString.Trim
+                m.r51_51_NO = drRow.Item("R51_51").ToString.Trim
+                m.r51_55_NO = drRow.Item("R51_55").ToString.Trim
+                m.r51_56_NO = drRow.Item("R51_56").ToString.Trim
+                m.r51_81_NO = ""
+                m.r51_82_NO = ""
+                m.r51_83_NO = ""
+                m.r51_89_NO = ""
+                m.r51_90_NO = UserID.Text
                 ii = ii + 1
-                Tablename(ii - 1) = Tablename1
+                Table_m(ii - 1) = m
             Next
 
-            Dim ser100 As New WebReference.Service1
-            Dim ser100_SAVE_r51 As String = ser100.SAVE_r51(DSN, Tablename)
+            Dim TS As New WebReference.Service1
+            Dim ReturnStr As String = TS.SAVE_r51(DSN, Table_m)
 
 
             ' The service signals success with an empty string. Any other text is shown and logged
             ' as the failure reason.
-            If ser100_SAVE_r51 = "" Then
+            If ReturnStr = "" Then
 
                 Dim dateStr As String
                 ' Here ii equals the row count, so this date comes from one second past the last
@@ -478,9 +475,9 @@ Public Class PDA111
                 drcommand.Parameters.Add("@R02_01", SqlDbType.NVarChar).Value = dateStr
                 ' drRow still holds the last row of the loop, so the saved defaults come from the
                 ' last uploaded entry.
-                drcommand.Parameters.Add("@R02_50", SqlDbType.NVarChar).Value = ((drRow.Item("R51_56")).ToString).Trim
-                drcommand.Parameters.Add("@R02_51", SqlDbType.NVarChar).Value = ((drRow.Item("R51_37")).ToString).Trim
-                drcommand.Parameters.Add("@R02_52", SqlDbType.NVarChar).Value = ((drRow.Item("R51_38")).ToString).Trim
+                drcommand.Parameters.Add("@R02_50", SqlDbType.NVarChar).Value = drRow.Item("R51_56").ToString.Trim
+                drcommand.Parameters.Add("@R02_51", SqlDbType.NVarChar).Value = drRow.Item("R51_37").ToString.Trim
+                drcommand.Parameters.Add("@R02_52", SqlDbType.NVarChar).Value = drRow.Item("R51_38").ToString.Trim
                 drcommand.ExecuteNonQuery()
                 Me.Enabled = True
                 MsgBox("上傳成功!!")
@@ -491,8 +488,8 @@ Public Class PDA111
                 drcommand.ExecuteNonQuery()
             Else
                 Me.Enabled = True
-                MsgBox("上傳失敗:" + ser100_SAVE_r51)
-                DataModule.LorbeNix_log("上傳失敗:" + ser100_SAVE_r51, 0)
+                MsgBox("上傳失敗:" + ReturnStr)
+                DataModule.LorbeNix_log("上傳失敗:" + ReturnStr, 0)
 
                 drconnection.Close()
                 drconnection.Dispose()
@@ -514,11 +511,11 @@ Public Class PDA111
         Try
 
 
-            Dim str989 As String
-            str989 = GetTime("yyyy/MM/dd HH:mm:ss")
+            Dim strNow As String
+            strNow = GetTime("yyyy/MM/dd HH:mm:ss")
             ' On the first entry of a new day, the defaults reset to 10, 08 and 00.
-            If Convert.ToDateTime(str989).ToString("yyyyMMdd") <> CType(R02_01.Text.Trim, String) Then
-                R02_01.Text = Convert.ToDateTime(str989).ToString("yyyyMMdd").Trim
+            If Convert.ToDateTime(strNow).ToString("yyyyMMdd") <> R02_01.Text.Trim Then
+                R02_01.Text = Convert.ToDateTime(strNow).ToString("yyyyMMdd").Trim
                 R02_50.Text = "10"
                 R02_51.Text = "08"
                 R02_52.Text = "00"
@@ -528,8 +525,8 @@ Public Class PDA111
             r51_56.Text = R02_50.Text.Trim
             r51_35.Text = R02_51.Text.Trim
             r51_36.Text = R02_52.Text.Trim
-            r51_37.Text = Convert.ToDateTime(str989).ToString("HH").Trim
-            r51_38.Text = Convert.ToDateTime(str989).ToString("mm").Trim
+            r51_37.Text = Convert.ToDateTime(strNow).ToString("HH").Trim
+            r51_38.Text = Convert.ToDateTime(strNow).ToString("mm").Trim
             getr51_55()
         Catch ex As Exception
         End Try
@@ -539,12 +536,9 @@ Public Class PDA111
     ''' </summary>
     Public Function GetTime(ByVal str As String) As String
         Dim strTime As String = "0"
-        Dim date_str3 As String
         Try
-            Dim ser100 As New WebReference.Service1
 
-            date_str3 = Convert.ToDateTime(Now).ToString("yyyy/MM/dd HH:mm:ss")
-            strTime = Convert.ToDateTime(date_str3).ToString(str)
+            strTime = Now.ToString(str)
 
         Catch ex As Exception
         End Try
@@ -553,13 +547,13 @@ Public Class PDA111
 
     Public Function GetTime(ByVal str As String, ByVal DSN As String, ByVal I As Integer) As String
         Dim strTime As String = "0"
-        Dim date_str3 As String
+        Dim Date_Str As String
         Try
-            Dim ser100 As New WebReference.Service1
+            Dim TS As New WebReference.Service1
 
-            date_str3 = ser100.GET_TIME(DSN)
+            Date_Str = TS.GET_TIME(DSN)
 
-            strTime = Convert.ToDateTime(date_str3).AddSeconds(I).ToString(str)
+            strTime = Convert.ToDateTime(Date_Str).AddSeconds(I).ToString(str)
 
         Catch ex As Exception
         End Try
