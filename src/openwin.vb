@@ -66,17 +66,17 @@ Public Class openwin
         col4.FormatInfo = Nothing
         col4.HeaderText = "採購單號"
         col4.MappingName = "R21_21"
-        col4.Width = 0.4166666666666667 * Screen.PrimaryScreen.Bounds.Width
+        col4.Width = 100 / 240 * Screen.PrimaryScreen.Bounds.Width
         col5.Format = ""
         col5.FormatInfo = Nothing
         col5.HeaderText = "成品型號"
         col5.MappingName = "R21_02"
-        col5.Width = 0.4166666666666667 * Screen.PrimaryScreen.Bounds.Width
+        col5.Width = 100 / 240 * Screen.PrimaryScreen.Bounds.Width
         col7.Format = ""
         col7.FormatInfo = Nothing
         col7.HeaderText = "數量"
         col7.MappingName = "R21_51"
-        col7.Width = 0.20833333333333334 * Screen.PrimaryScreen.Bounds.Width
+        col7.Width = 50 / 240 * Screen.PrimaryScreen.Bounds.Width
         col9.Format = ""
         col9.FormatInfo = Nothing
         col9.HeaderText = "上傳日期"
@@ -150,8 +150,8 @@ Public Class openwin
             ' Each parameter is added under the same condition that appended its placeholder, so
             ' placeholders and parameters always match. The text is wrapped in % on both sides for a
             ' contains match.
-            If QryValue1.Text.Trim <> "" Then MyAdpt.SelectCommand.Parameters.Add(New SqlServerCe.SqlCeParameter("@Qry1", CObj("%" & QryValue1.Text.Trim & "%")))
-            If QryValue2.Text.Trim <> "" Then MyAdpt.SelectCommand.Parameters.Add(New SqlServerCe.SqlCeParameter("@Qry2", CObj("%" & QryValue2.Text.Trim & "%")))
+            If QryValue1.Text.Trim <> "" Then MyAdpt.SelectCommand.Parameters.Add(New SqlServerCe.SqlCeParameter("@Qry1", "%" & QryValue1.Text.Trim & "%"))
+            If QryValue2.Text.Trim <> "" Then MyAdpt.SelectCommand.Parameters.Add(New SqlServerCe.SqlCeParameter("@Qry2", "%" & QryValue2.Text.Trim & "%"))
             If Not MyDs.Tables("dsMain") Is Nothing Then MyDs.Tables("dsMain").Clear()
             MyAdpt.Fill(MyDs, "dsMain")
             Grid1.DataSource = MyDs.Tables("dsMain")

@@ -80,19 +80,19 @@ Public Class openwin1
         col2.FormatInfo = Nothing
         col2.HeaderText = "批號"
         col2.MappingName = "R51_21"
-        col2.Width = 0.4166666666666667 * Screen.PrimaryScreen.Bounds.Width
+        col2.Width = 100 / 240 * Screen.PrimaryScreen.Bounds.Width
 
         col3.Format = ""
         col3.FormatInfo = Nothing
         col3.HeaderText = "成品型號"
         col3.MappingName = "R51_02"
-        col3.Width = 0.4166666666666667 * Screen.PrimaryScreen.Bounds.Width
+        col3.Width = 100 / 240 * Screen.PrimaryScreen.Bounds.Width
 
         col4.Format = ""
         col4.FormatInfo = Nothing
         col4.HeaderText = "數量"
         col4.MappingName = "R51_51"
-        col4.Width = 0.20833333333333334 * Screen.PrimaryScreen.Bounds.Width
+        col4.Width = 50 / 240 * Screen.PrimaryScreen.Bounds.Width
 
         col5.Format = ""
         col5.FormatInfo = Nothing

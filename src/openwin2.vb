@@ -72,12 +72,12 @@ Public Class openwin2
         C7.FormatInfo = Nothing
         C7.HeaderText = "成品型號"
         C7.MappingName = "R31_02"
-        C7.Width = (0.4166666666666667) * Screen.PrimaryScreen.Bounds.Width 'screen解析度
+        C7.Width = 100 / 240 * Screen.PrimaryScreen.Bounds.Width 'screen解析度
         C8.Format = ""
         C8.FormatInfo = Nothing
         C8.HeaderText = "數量"
         C8.MappingName = "R31_51"
-        C8.Width = (0.20833333333333334) * Screen.PrimaryScreen.Bounds.Width 'screen解析度
+        C8.Width = 50 / 240 * Screen.PrimaryScreen.Bounds.Width 'screen解析度
         C9.Format = ""
         C9.FormatInfo = Nothing
         C9.HeaderText = "上傳日期"
@@ -88,12 +88,12 @@ Public Class openwin2
         C10.FormatInfo = Nothing
         C10.HeaderText = "轉出庫別"
         C10.MappingName = "R31_16"
-        C10.Width = (0.20833333333333334) * Screen.PrimaryScreen.Bounds.Width 'screen解析度
+        C10.Width = 50 / 240 * Screen.PrimaryScreen.Bounds.Width 'screen解析度
         C11.Format = ""
         C11.FormatInfo = Nothing
         C11.HeaderText = "轉入庫別"
         C11.MappingName = "R31_17"
-        C11.Width = (0.20833333333333334) * Screen.PrimaryScreen.Bounds.Width 'screen解析度
+        C11.Width = 50 / 240 * Screen.PrimaryScreen.Bounds.Width 'screen解析度
 
         ' This must equal the table name passed to Fill ("dsMain"), or the column styles are not
         ' applied.
