@@ -91,7 +91,7 @@ Public Class PDA301
             Dim DT0 As DataSet = New DataSet 'Main Tabe
             Dim Dt1_upload() As LorbeNix.WebReference.Table_i27 '上傳
             Dim DT0_add As LorbeNix.WebReference.Table_i27 '上傳
-            Dim Table_01 As String = "" 'table_01
+            Dim I_Date As String = ""
             Dim I As Integer = 0
             Dim CD_Date As String = ""
             Dim CD_Time As String = ""
@@ -131,12 +131,12 @@ Public Class PDA301
                     '--抓時間
                     CD_Date = GetTime("yyyy/MM/dd HH:mm:ss", R00_01, I)
                     CD_Time = Convert.ToDateTime(CD_Date).ToString("HH:mm:ss")
-                    Table_01 = Convert.ToDateTime(CD_Date).ToString("yyyyMMdd")
+                    I_Date = Convert.ToDateTime(CD_Date).ToString("yyyyMMdd")
 
                     '宣告新增
                     DT0_add = New LorbeNix.WebReference.Table_i27
                     DT0_add.i27_01_NO = CD_Time
-                    DT0_add.i27_03_NO = Table_01
+                    DT0_add.i27_03_NO = I_Date
                     DT0_add.i27_02_NO = ROW_1.Item("R31_02").ToString.Trim
                     DT0_add.i27_05_NO = ROW_1.Item("R31_05").ToString.Trim
                     DT0_add.i27_16_NO = ROW_1.Item("R31_16").ToString.Trim
@@ -148,10 +148,10 @@ Public Class PDA301
                     Dt1_upload(I - 1) = DT0_add
                     ProgressBar1.Value = I
                 Next
-                Dim EXU As New LorbeNix.WebReference.Service1
+                Dim TS As New LorbeNix.WebReference.Service1
                 ' An empty reply means success, and any other text is the server's error message.
-                Dim UP As String = EXU.SAVE_i27(R00_01, Dt1_upload)
-                If UP = "" Then
+                Dim ReturnStr As String = TS.SAVE_i27(R00_01, Dt1_upload)
+                If ReturnStr = "" Then
                     ProgressBar1.Visible = False
                     Me.Enabled = True
                     MsgBox("上傳成功!!")
@@ -163,8 +163,8 @@ Public Class PDA301
                 Else
                     ProgressBar1.Visible = False
                     Me.Enabled = True
-                    MsgBox("上傳失敗:" & UP)
-                    LorbeNix_log("上傳失敗:" & UP, 0)
+                    MsgBox("上傳失敗:" & ReturnStr)
+                    LorbeNix_log("上傳失敗:" & ReturnStr, 0)
                     Sqlcecn.Close()
                     Sqlcecn.Dispose()
                     Exit Sub
@@ -184,9 +184,9 @@ Public Class PDA301
         GetTime = "0"
         Try
             Dim CD_Date As String
-            Dim UP As New LorbeNix.WebReference.Service1
+            Dim TS As New LorbeNix.WebReference.Service1
 
-            CD_Date = UP.GET_TIME(DSN)
+            CD_Date = TS.GET_TIME(DSN)
             GetTime = Convert.ToDateTime(CD_Date).AddSeconds(I).ToString(str)
         Catch ex As Exception
         End Try
